@@ -405,6 +405,8 @@ Public Class mFrmMT2412
         '----------------------------------------------------------------------------------
         mstrCommand = Command()
         Call subXml_画面定義_Read()
+        ' An unreadable layout file has closed the form; nothing more is loaded or shown.
+        If Me.IsDisposed Then Exit Sub
         '---------------------------------------
         'システム情報の取得
         '----------------------------------------------------------------------------------
@@ -436,6 +438,7 @@ Public Class mFrmMT2412
 
     Private Sub FrmMT2412_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Dim intI As Integer
+        If Me.IsDisposed Then Exit Sub
 
         With gFrmプリント範囲
             '-----------------------------------------------------------------------
@@ -591,8 +594,9 @@ Public Class mFrmMT2412
             .Fkey(C_F設定) = True
             .subFkey_Function()
             ' The range form is modal and runs the whole session. When it closes, this hidden host
-            ' form closes too, ending the application.
+            ' form closes too, ending the application. Mono ignores Close on a disabled form.
             .ShowDialog()
+            Me.Enabled = True
             Me.Close()
 
         End With
@@ -667,6 +671,7 @@ Public Class mFrmMT2412
                     End If
                 End With
                 XmlReader.Close()
+                Me.Enabled = True
                 Me.Close()
 
             End Try
