@@ -463,7 +463,7 @@ Partial Class FrmMT2412_問合せ
         Me.dgvMT2412.RowHeadersVisible = False
         Me.dgvMT2412.RowHeadersWidth = 60
         Me.dgvMT2412.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
-        Me.dgvMT2412.RowTemplate.Height = 21
+        Me.dgvMT2412.RowTemplate.Height = 22
         Me.dgvMT2412.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgvMT2412.Size = New System.Drawing.Size(952, 362)
         Me.dgvMT2412.TabIndex = 1
