@@ -61,10 +61,14 @@ Public Class mFrm集計明細
         gblnCancel = False
     End Sub
 
-    Private Sub mFrm集計明細_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
-        Me.Refresh()
-        sub集計実行()
-        Me.Close()
+    ''' <summary>表示されるたびに集計して閉じる（Mono は 2 回目以降の ShowDialog で Shown を起こさない）</summary>
+    Private Sub mFrm集計明細_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then Exit Sub
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             Me.Refresh()
+                                             sub集計実行()
+                                             Me.Close()
+                                         End Sub))
     End Sub
 
     Private Sub sub集計実行()

@@ -78,6 +78,27 @@ Public Class InquiryTests
     End Sub
 
     <Fact>
+    Public Sub SecondInquiryInOneSessionSumsAgain()
+        TwoStores()
+        Dim counts As New List(Of Integer)
+        RunProgram(Sub()
+                       With gFrmプリント範囲
+                           Enter(.txt店舗From, "1")
+                           Enter(.txt年月From, "2026/11")
+                           Enter(.txt商品From, CStr(JAN))
+                           For Each storeTo As String In {"2", "1"}
+                               Enter(.txt店舗To, storeTo)
+                               WhenShown(Frm問合せ, Sub() Press(Frm問合せ.CntFP, 1))
+                               Press(.CntFP, 12)
+                               counts.Add(gdtbMain.Rows.Count)
+                           Next
+                           Press(.CntFP, 1)
+                       End With
+                   End Sub)
+        Assert.Equal({2, 1}, counts)
+    End Sub
+
+    <Fact>
     Public Sub ProductZeroGivesMessage60()
         NewStart()
         Dim guide As String = Nothing

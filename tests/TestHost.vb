@@ -88,8 +88,10 @@ Public Module TestHost
                 RemoveHandler Application.ThreadException, AddressOf OnThreadException
             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
+        thread.IsBackground = True
         thread.Start()
-        thread.Join()
+        ' A program stuck in a dialog that no longer ends is left behind on its thread.
+        If Not thread.Join((seconds + 10) * 1000) Then Throw New TimeoutException("The program did not end in " & seconds & " s.")
         If mFailure IsNot Nothing Then Throw New Exception("The program run failed: " & mFailure.Message, mFailure)
     End Sub
 
@@ -103,7 +105,7 @@ Public Module TestHost
         AddHandler form.Shown, handler
     End Sub
 
-    ''' <summary>Runs action once on the first open form (a dialog the program makes itself) that match accepts.</summary>
+    ''' <summary>Runs action once on the first open form (a dialog the program makes itself) that match accepts; call it inside the script.</summary>
     Public Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
         mWaits.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(match, action))
     End Sub
