@@ -1,0 +1,92 @@
+''' <summary>F5 表示, F6 即印字, F7 ＰＤＦ in the inquiry window: the report on screen, on the printer and as a PDF.</summary>
+Public Class ReportTests
+    Private Const JAN As Long = 4901234567894
+    Private ReadOnly PdfFile As String = Path.Combine(Path.GetTempPath, "MT2412_ReportTests.PDF")
+
+    ''' <summary>Multi-store mode, stores 1–30 carrying the product; in November 2026 store n buys 1000 + n and sells n.</summary>
+    Private Sub ThirtyStores(ByVal printNo As String)
+        NewStart()
+        Sql("INSERT INTO SNAME VALUES (1, 999, 55, '複数店舗', 1)")
+        Sql("INSERT INTO TENPO SELECT 1, g, '店' || g FROM generate_series(2, 30) g")
+        Sql("INSERT INTO SYOHN (KAISYA, TENPO, JAN, SYOHNNM, BUMON, SIIRE, MAKER, DKIN, UKIN, ESDATE, UDATE, HINBAN, COLONO, SIZENO)" &
+            " VALUES (1, 1, @p0, 'チョコ菓子', 10, 20, 30, 80, 120, 20261105, 20261120, 'A-1', 3, 2)", JAN)
+        Sql("INSERT INTO URTZM (KAISYA, TENPO, JAN, HIDUKE, SIR_KOSU, URI_KOSU) SELECT 1, g, @p0, 20261110, 1000 + g, g FROM generate_series(1, 30) g", JAN)
+        Dim ini As cls共通.mclsCommDB.XmlIniData = ReadIni()
+        ini.XmlPrintNo = printNo
+        Using writer As New StreamWriter(IniFile, False, Text.Encoding.GetEncoding("Shift_JIS"))
+            Call New Xml.Serialization.XmlSerializer(GetType(cls共通.mclsCommDB.XmlIniData)).Serialize(writer, ini)
+        End Using
+        File.Delete(PdfFile)
+    End Sub
+
+    ''' <summary>Runs the inquiry of stores 1–30, then inquiry inside the inquiry window (it registers its waits and presses its key).</summary>
+    Private Sub Inquire(ByVal inquiry As Action)
+        RunProgram(Sub()
+                       With gFrmプリント範囲
+                           Enter(.txt店舗From, "1")
+                           Enter(.txt店舗To, "30")
+                           Enter(.txt年月From, "2026/11")
+                           Enter(.txt商品From, CStr(JAN))
+                           WhenShown(Frm問合せ, Sub()
+                                                 inquiry()
+                                                 Press(Frm問合せ.CntFP, 1)
+                                             End Sub)
+                           Press(.CntFP, 12)
+                           Press(.CntFP, 1)
+                       End With
+                   End Sub)
+    End Sub
+
+    ''' <summary>The inquiry window's lines as the report prints them: one per store, then 合計 and the totals.</summary>
+    Private Function InquiryLines() As List(Of String)
+        Dim lines As New List(Of String)
+        For Each row As DataGridViewRow In Frm問合せ.dgvMT2412.Rows
+            lines.Add(String.Join(" ", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue)))
+        Next
+        lines.Add("合計 " & String.Join(" ", {Frm問合せ.lblZaiko_S, Frm問合せ.lblSiire, Frm問合せ.lblHenpin, Frm問合せ.lblIdo,
+                                              Frm問合せ.lblUri_S, Frm問合せ.lblUri_T, Frm問合せ.lblRosu, Frm問合せ.lblZaiko}.Select(Function(l) l.Text)))
+        Return lines
+    End Function
+
+    ''' <summary>
+    ''' Answers Mono's save dialog (CommonDialog+DialogForm, titled …ＰＤＦ書出し): types fileName into the name box (the
+    ''' combo box holding the proposed *.PDF name) and presses its AcceptButton (Save), or with Nothing its CancelButton.
+    ''' </summary>
+    Private Sub AnswerSaveDialog(ByVal fileName As String)
+        WhenOpen(Function(f) f.Text.EndsWith("ＰＤＦ書出し"),
+                 Sub(f)
+                     If fileName Is Nothing Then
+                         CType(f.CancelButton, Button).PerformClick()
+                     Else
+                         f.Controls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".PDF")).Text = fileName
+                         CType(f.AcceptButton, Button).PerformClick()
+                     End If
+                 End Sub)
+    End Sub
+
+    Private Function PdfText(ByVal file As String) As String
+        Dim info As New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
+        Using p As Process = Process.Start(info)
+            Return Text.RegularExpressions.Regex.Replace(p.StandardOutput.ReadToEnd, "[ \t]+", " ")
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub F7WritesTheReportAsPdf()
+        ThirtyStores("41")
+        Dim lines As List(Of String) = Nothing
+        Inquire(Sub()
+                    lines = InquiryLines()
+                    AnswerSaveDialog(PdfFile)
+                    Press(Frm問合せ.CntFP, 7)
+                End Sub)
+        Assert.Equal(2, PdfSharp.Pdf.IO.PdfReader.Open(PdfFile, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
+        Dim text As String = PdfText(PdfFile)
+        IO.File.WriteAllText("/tmp/rpt/pdf.txt", text)
+        For Each line As String In lines
+            Assert.Contains(line, text)
+        Next
+        Assert.Equal("42", ReadIni().XmlPrintNo)
+    End Sub
+End Class
