@@ -64,14 +64,14 @@ Public Class ReportTests
                  End Sub)
     End Sub
 
-    Private Function PdfText(ByVal file As String) As String
-        Dim info As New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
+    Private Function Output(ByVal command As String, ByVal arguments As String) As String
+        Dim info As New ProcessStartInfo(command, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
         Using p As Process = Process.Start(info)
-            Return Text.RegularExpressions.Regex.Replace(p.StandardOutput.ReadToEnd, "[ \t]+", " ")
+            Return p.StandardOutput.ReadToEnd
         End Using
     End Function
 
+    ''' <summary>The PDF has two pages (26 stores, then 4 and the totals) with the inquiry's figures; print number 41 becomes 42.</summary>
     <Fact>
     Public Sub F7WritesTheReportAsPdf()
         ThirtyStores("41")
@@ -82,11 +82,67 @@ Public Class ReportTests
                     Press(Frm問合せ.CntFP, 7)
                 End Sub)
         Assert.Equal(2, PdfSharp.Pdf.IO.PdfReader.Open(PdfFile, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
-        Dim text As String = PdfText(PdfFile)
-        IO.File.WriteAllText("/tmp/rpt/pdf.txt", text)
+        Dim content As String = Text.RegularExpressions.Regex.Replace(Output("pdftotext", "-layout " & PdfFile & " -"), "[ \t]+", " ")
         For Each line As String In lines
-            Assert.Contains(line, text)
+            Assert.Contains(line, content)
         Next
+        Assert.Contains("SEQ : 42", content)
         Assert.Equal("42", ReadIni().XmlPrintNo)
+    End Sub
+
+    ''' <summary>The print goes to the default queue (cups-pdf): one more completed job, whose PDF in ~/PDF has the two pages.</summary>
+    <Fact>
+    Public Sub F6PrintsTheReport()
+        ThirtyStores("1")
+        Dim jobs As Integer = Output("lpstat", "-W completed -o").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        Dim started As Date = Now
+        Inquire(Sub() Press(Frm問合せ.CntFP, 6))
+        For i As Integer = 1 To 60
+            If Output("lpstat", "-W completed -o").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length > jobs Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Dim printed As FileInfo = New DirectoryInfo(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")).GetFiles("*.pdf").OrderBy(Function(f) f.LastWriteTime).Last
+        Assert.True(printed.LastWriteTime >= started)
+        Assert.Equal(2, PdfSharp.Pdf.IO.PdfReader.Open(printed.FullName, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
+    End Sub
+
+    ''' <summary>The preview holds both pages and F8 turns to the second; print number 999 wraps to 1.</summary>
+    <Fact>
+    Public Sub F5ShowsThePagesAndTurnsThem()
+        ThirtyStores("999")
+        Dim pages As Integer, pageMsg As String = Nothing
+        Inquire(Sub()
+                    WhenOpen(Function(f) TypeOf f Is mFrmRptPrint AndAlso CType(f, mFrmRptPrint).Viewer.Document IsNot Nothing,
+                             Sub(f)
+                                 With CType(f, mFrmRptPrint)
+                                     pages = .Viewer.Document.Pages.Count
+                                     Press(.CntFP, 8)
+                                     pageMsg = Shown(.CntFP, "lblMsg")
+                                     Press(.CntFP, 1)
+                                 End With
+                             End Sub)
+                    Press(Frm問合せ.CntFP, 5)
+                End Sub)
+        Assert.Equal(2, pages)
+        Assert.Equal("2 / 2 ページ", pageMsg)
+        Assert.Equal("1", ReadIni().XmlPrintNo)
+    End Sub
+
+    <Fact>
+    Public Sub CancelledSaveDialogGivesMessage23AndNoReport()
+        ThirtyStores("1")
+        Dim guide As String = Nothing, opened As Boolean = False
+        Inquire(Sub()
+                    AnswerSaveDialog(Nothing)
+                    WhenOpen(Function(f) TypeOf f Is mFrmRptPrint, Sub(f)
+                                                                     opened = True
+                                                                     f.Close()
+                                                                 End Sub)
+                    Press(Frm問合せ.CntFP, 7)
+                    guide = Shown(gFrmプリント範囲.CntFP, "lblMsg")
+                End Sub)
+        Assert.Equal("ＰＤＦ書出しを取り消しました。", guide)
+        Assert.False(opened)
+        Assert.False(File.Exists(PdfFile))
     End Sub
 End Class

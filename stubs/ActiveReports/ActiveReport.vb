@@ -258,7 +258,7 @@ Namespace DataDynamics.ActiveReports
         Public ReadOnly Controls As New List(Of ARControl)
         Public Property Visible As Boolean = True
         Public Property BackColor As Color
-        Public Property Height As Single
+        Friend Height As Single
         Public Event Format(ByVal sender As Object, ByVal e As EventArgs)
         Friend mlstBookmark As New List(Of String)
         ''' <summary>この区域を置くページのしおりに加える</summary>

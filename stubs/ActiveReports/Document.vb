@@ -69,7 +69,7 @@ Namespace DataDynamics.ActiveReports.Document
                         End Using
                     Case Else
                         Using fnt As New Font(item.FontName, item.FontSize, If(item.Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point),
-                              br As New SolidBrush(item.Color), sf As New StringFormat(StringFormatFlags.NoWrap)
+                              br As New SolidBrush(item.Color), sf As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
                             sf.Alignment = CType(item.Align, StringAlignment)
                             sf.LineAlignment = StringAlignment.Center
                             g.DrawString(item.Text, fnt, br, New RectangleF(item.X, item.Y, item.W, item.H), sf)

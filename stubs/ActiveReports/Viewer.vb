@@ -43,15 +43,18 @@ Namespace DataDynamics.ActiveReports
             MyBase.OnPaint(e)
             If mDocument Is Nothing OrElse mDocument.Pages.Count = 0 Then Exit Sub
             Dim pg As Document.Page = mDocument.Pages(_PageIndex)
-            Dim g As Graphics = e.Graphics
-            Dim sngW As Single = Me.ClientSize.Width * 72 / g.DpiX
-            Dim sngH As Single = Me.ClientSize.Height * 72 / g.DpiY
-            Dim sngZoom As Single = Math.Min((sngW - 12) / pg.Width, (sngH - 12) / pg.Height)
-            g.PageUnit = GraphicsUnit.Point
-            g.TranslateTransform((sngW - pg.Width * sngZoom) / 2, (sngH - pg.Height * sngZoom) / 2)
-            g.ScaleTransform(sngZoom, sngZoom)
-            g.FillRectangle(Brushes.White, 0, 0, pg.Width, pg.Height)
-            pg.Draw(g)
+            '1 ポイント = sngZoom ピクセルの画像に描いてから貼る（Mono の libgdiplus は ScaleTransform 下の文字位置がずれるため）
+            Dim sngZoom As Single = Math.Min((Me.ClientSize.Width - 16) / pg.Width, (Me.ClientSize.Height - 16) / pg.Height)
+            If sngZoom <= 0 Then Exit Sub
+            Using bmp As New Bitmap(CInt(pg.Width * sngZoom), CInt(pg.Height * sngZoom))
+                bmp.SetResolution(72 * sngZoom, 72 * sngZoom)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    g.PageUnit = GraphicsUnit.Point
+                    pg.Draw(g)
+                End Using
+                e.Graphics.DrawImageUnscaled(bmp, (Me.ClientSize.Width - bmp.Width) \ 2, (Me.ClientSize.Height - bmp.Height) \ 2)
+            End Using
         End Sub
     End Class
 End Namespace
