@@ -1404,6 +1404,7 @@ Public Class mFrmMT2412
             Call objFrmSYOHN_Get.ShowDialog()
             If .blnOutFLAG Then
                 gFrmプリント範囲.txt商品From.Text = Format(.lngOutJAN, "#0")
+                gFrmプリント範囲.fnc入力チェック()
             End If
 
         End With

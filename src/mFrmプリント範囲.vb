@@ -237,7 +237,7 @@ Public Class mFrmプリント範囲
     ''' <summary>
     ''' 全項目を確かめて名称を表示する。最初の誤りで mblnERR_On と案内メッセージを立て、正しければ両方を消す。
     ''' </summary>
-    Private Function fnc入力チェック() As Boolean
+    Public Function fnc入力チェック() As Boolean
         Dim txtErr As NnsTextBox.NnsTextBox = Nothing
         Dim lngTenpoFrom As Long = fnc数値(txt店舗From)
         Dim lngTenpoTo As Long = fnc数値(txt店舗To)

@@ -11,7 +11,7 @@ Public Class SearchTests
     Public Sub F11ListsDepartmentProductsByNameAndEnterReturnsCode()
         NewStart()
         AddProducts()
-        Dim all As New List(Of String), narrowed As New List(Of String), code As String = Nothing
+        Dim all As New List(Of String), narrowed As New List(Of String), code As String = Nothing, name As String = Nothing
         RunProgram(Sub()
                        With gFrmプリント範囲
                            WhenOpen(Function(f) TypeOf f Is frmSYOHN_get.mFrmSYOHN_Get,
@@ -25,12 +25,14 @@ Public Class SearchTests
                            Enter(.txt部門From, "10")
                            Press(.CntFP, 11)
                            code = .txt商品From.Text
+                           name = .lbl商品NmFrom.Text
                            Press(.CntFP, 1)
                        End With
                    End Sub)
         Assert.Equal({"4901000000017|りんごジュース|食品|青森果汁", "4901000000024|みかん|食品|"}, all)
         Assert.Equal({"4901000000017"}, narrowed)
         Assert.Equal("4901000000017", code)
+        Assert.Equal("りんごジュース", name)
     End Sub
 
     <Fact>
