@@ -17,6 +17,19 @@ Public Module TestHost
     Public ReadOnly Messages As New List(Of String)
 
     Private mFailure As Exception
+    ''' <summary>
+    ''' Mono's finalizer of a closed form reaches into its owner form; once the owner of an earlier run is collected
+    ''' too, that fails on its fonts and ends the process. The forms of every run are kept (mKeep), and at the end
+    ''' the process exits with the runner's exit code without finalizers.
+    ''' </summary>
+    Private ReadOnly mKeep As New HashSet(Of Form)
+    Private Declare Sub ExitNow Lib "libc" Alias "_exit" (ByVal status As Integer)
+    Private ReadOnly mExitHook As Boolean = HookExit()
+
+    Private Function HookExit() As Boolean
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() ExitNow(Environment.ExitCode)
+        Return True
+    End Function
     Private mWaits As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
 
     Public Sub Sql(ByVal text As String, ByVal ParamArray values() As Object)
@@ -78,9 +91,12 @@ Public Module TestHost
                 AddHandler timer.Tick, Sub() OnTick(started, seconds)
                 AddHandler Application.ThreadException, AddressOf OnThreadException
                 If script IsNot Nothing Then WhenShown(gFrmプリント範囲, Sub() script())
+                mKeep.UnionWith({gFrmプリント範囲, gFrm集計明細, Frm問合せ})
                 timer.Start()
+                Dim host As New mFrmMT2412
+                mKeep.Add(host)
                 Try
-                    Application.Run(New mFrmMT2412)
+                    Application.Run(host)
                 Catch ex As Exception
                     mFailure = ex
                 End Try
@@ -148,6 +164,7 @@ Public Module TestHost
 
     Private Sub OnTick(ByVal started As Date, ByVal seconds As Integer)
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList
+            mKeep.Add(form)
             If form.GetType.Name = "MessageBoxForm" AndAlso form.Visible Then
                 Messages.Add(CStr(form.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)))
                 form.Close()
