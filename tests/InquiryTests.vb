@@ -27,28 +27,13 @@ Public Class InquiryTests
         Sql("INSERT INTO URTZM (KAISYA, TENPO, JAN, HIDUKE, SIR_KOSU) VALUES (1, 2, @p0, 20261205, 1000)", JAN)
     End Sub
 
-    ''' <summary>Enters stores, month and product, presses F12 and returns the grid's rows and the totals line.</summary>
+    ''' <summary>Runs the inquiry of stores 1–stores and returns the grid's rows and the totals line.</summary>
     Private Function Inquire(ByVal stores As String, Optional ByVal view As Action = Nothing) As List(Of String)
-        Dim rows As New List(Of String)
-        RunProgram(Sub()
-                       With gFrmプリント範囲
-                           Enter(.txt店舗From, "1")
-                           Enter(.txt店舗To, stores)
-                           Enter(.txt年月From, "2026/11")
-                           Enter(.txt商品From, CStr(JAN))
-                           WhenShown(Frm問合せ, Sub()
-                                                 For Each row As DataGridViewRow In Frm問合せ.dgvMT2412.Rows
-                                                     rows.Add(String.Join(" ", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue)))
-                                                 Next
-                                                 rows.Add(String.Join(" ", {Frm問合せ.lblZaiko_S, Frm問合せ.lblSiire, Frm問合せ.lblHenpin, Frm問合せ.lblIdo,
-                                                          Frm問合せ.lblUri_S, Frm問合せ.lblUri_T, Frm問合せ.lblRosu, Frm問合せ.lblZaiko}.Select(Function(l) l.Text)))
-                                                 If view IsNot Nothing Then view()
-                                                 Press(Frm問合せ.CntFP, 1)
-                                             End Sub)
-                           Press(.CntFP, 12)
-                           Press(.CntFP, 1)
-                       End With
-                   End Sub)
+        Dim rows As List(Of String) = Nothing
+        TestHost.Inquire(stores, JAN, Sub()
+                                          rows = InquiryLines()
+                                          If view IsNot Nothing Then view()
+                                      End Sub)
         Return rows
     End Function
 

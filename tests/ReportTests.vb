@@ -5,48 +5,18 @@ Public Class ReportTests
 
     ''' <summary>Multi-store mode, stores 1–30 carrying the product; in November 2026 store n buys 1000 + n and sells n.</summary>
     Private Sub ThirtyStores(ByVal printNo As String)
-        NewStart()
+        NewStart(printNo:=printNo)
         Sql("INSERT INTO SNAME VALUES (1, 999, 55, '複数店舗', 1)")
         Sql("INSERT INTO TENPO SELECT 1, g, '店' || g FROM generate_series(2, 30) g")
         Sql("INSERT INTO SYOHN (KAISYA, TENPO, JAN, SYOHNNM, BUMON, SIIRE, MAKER, DKIN, UKIN, ESDATE, UDATE, HINBAN, COLONO, SIZENO)" &
             " VALUES (1, 1, @p0, 'チョコ菓子', 10, 20, 30, 80, 120, 20261105, 20261120, 'A-1', 3, 2)", JAN)
         Sql("INSERT INTO URTZM (KAISYA, TENPO, JAN, HIDUKE, SIR_KOSU, URI_KOSU) SELECT 1, g, @p0, 20261110, 1000 + g, g FROM generate_series(1, 30) g", JAN)
-        Dim ini As cls共通.mclsCommDB.XmlIniData = ReadIni()
-        ini.XmlPrintNo = printNo
-        Using writer As New StreamWriter(IniFile, False, Text.Encoding.GetEncoding("Shift_JIS"))
-            Call New Xml.Serialization.XmlSerializer(GetType(cls共通.mclsCommDB.XmlIniData)).Serialize(writer, ini)
-        End Using
         File.Delete(PdfFile)
     End Sub
 
-    ''' <summary>Runs the inquiry of stores 1–30, then inquiry inside the inquiry window (it registers its waits and presses its key).</summary>
-    Private Sub Inquire(ByVal inquiry As Action)
-        RunProgram(Sub()
-                       With gFrmプリント範囲
-                           Enter(.txt店舗From, "1")
-                           Enter(.txt店舗To, "30")
-                           Enter(.txt年月From, "2026/11")
-                           Enter(.txt商品From, CStr(JAN))
-                           WhenShown(Frm問合せ, Sub()
-                                                 inquiry()
-                                                 Press(Frm問合せ.CntFP, 1)
-                                             End Sub)
-                           Press(.CntFP, 12)
-                           Press(.CntFP, 1)
-                       End With
-                   End Sub)
+    Private Sub Inquire(ByVal inside As Action)
+        TestHost.Inquire("30", JAN, inside)
     End Sub
-
-    ''' <summary>The inquiry window's lines as the report prints them: one per store, then 合計 and the totals.</summary>
-    Private Function InquiryLines() As List(Of String)
-        Dim lines As New List(Of String)
-        For Each row As DataGridViewRow In Frm問合せ.dgvMT2412.Rows
-            lines.Add(String.Join(" ", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue)))
-        Next
-        lines.Add("合計 " & String.Join(" ", {Frm問合せ.lblZaiko_S, Frm問合せ.lblSiire, Frm問合せ.lblHenpin, Frm問合せ.lblIdo,
-                                              Frm問合せ.lblUri_S, Frm問合せ.lblUri_T, Frm問合せ.lblRosu, Frm問合せ.lblZaiko}.Select(Function(l) l.Text)))
-        Return lines
-    End Function
 
     ''' <summary>
     ''' Answers Mono's save dialog (CommonDialog+DialogForm, titled …ＰＤＦ書出し): types fileName into the name box (the
@@ -78,6 +48,7 @@ Public Class ReportTests
         Dim lines As List(Of String) = Nothing
         Inquire(Sub()
                     lines = InquiryLines()
+                    lines(lines.Count - 1) = "合計 " & lines.Last
                     AnswerSaveDialog(PdfFile)
                     Press(Frm問合せ.CntFP, 7)
                 End Sub)

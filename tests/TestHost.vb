@@ -54,7 +54,7 @@ Public Module TestHost
     ''' A first start: the database holds only company 1's system row (calendar months), store 1 本店 and operator 1;
     ''' 初期設定.xml names store 1, terminal 1, operator 1, processing store 1 and the test database; no layout file.
     ''' </summary>
-    Public Sub NewStart(Optional ByVal operatorCode As String = "00001")
+    Public Sub NewStart(Optional ByVal operatorCode As String = "00001", Optional ByVal printNo As String = "0")
         For Each table As String In {"URTZM", "SYOHN", "HINBAN", "TANTO", "MAKER", "SIIRE", "BUMON", "TENPO", "SNAME", "SYSTM"}
             Sql("DELETE FROM " & table)
         Next
@@ -69,6 +69,7 @@ Public Module TestHost
         ini.Xml端末 = "1"
         ini.Xml担当者 = operatorCode
         ini.Xml処理店舗 = "1"
+        ini.XmlPrintNo = printNo
         ini.XmlLOG = "1"
         Using writer As New StreamWriter(IniFile, False, Text.Encoding.GetEncoding("Shift_JIS"))
             Call New XmlSerializer(GetType(cls共通.mclsCommDB.XmlIniData)).Serialize(writer, ini)
@@ -125,6 +126,38 @@ Public Module TestHost
     Public Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
         mWaits.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(match, action))
     End Sub
+
+    ''' <summary>
+    ''' Enters stores 1–storeTo, November 2026 and the product, presses F12, runs inside in the inquiry window, then
+    ''' F1 there and on the condition screen.
+    ''' </summary>
+    Public Sub Inquire(ByVal storeTo As String, ByVal jan As Long, ByVal inside As Action)
+        RunProgram(Sub()
+                       With gFrmプリント範囲
+                           Enter(.txt店舗From, "1")
+                           Enter(.txt店舗To, storeTo)
+                           Enter(.txt年月From, "2026/11")
+                           Enter(.txt商品From, CStr(jan))
+                           WhenShown(Frm問合せ, Sub()
+                                                 inside()
+                                                 Press(Frm問合せ.CntFP, 1)
+                                             End Sub)
+                           Press(.CntFP, 12)
+                           Press(.CntFP, 1)
+                       End With
+                   End Sub)
+    End Sub
+
+    ''' <summary>The inquiry window's grid rows, then its totals line.</summary>
+    Public Function InquiryLines() As List(Of String)
+        Dim lines As New List(Of String)
+        For Each row As DataGridViewRow In Frm問合せ.dgvMT2412.Rows
+            lines.Add(String.Join(" ", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue)))
+        Next
+        lines.Add(String.Join(" ", {Frm問合せ.lblZaiko_S, Frm問合せ.lblSiire, Frm問合せ.lblHenpin, Frm問合せ.lblIdo,
+                                    Frm問合せ.lblUri_S, Frm問合せ.lblUri_T, Frm問合せ.lblRosu, Frm問合せ.lblZaiko}.Select(Function(l) l.Text)))
+        Return lines
+    End Function
 
     ''' <summary>Presses function key n (13–24 are Shift+F1–F12) on a form's footer panel.</summary>
     Public Sub Press(ByVal panel As cntFkeyPanel.cntFkeyPanel, ByVal key As Integer)
