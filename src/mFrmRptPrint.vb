@@ -1,6 +1,7 @@
 ''' <summary>
 ''' 帳票出力：印刷通番を進めて RptMT2412_Out を実行し、gintPrintType により 1 画面表示、2 即印字（gstrPrinterNm、
 ''' 空なら既定のプリンター）、3 ＰＤＦ書出し（gobjCommDB.mstrCSV_Write_File_Name）を行う。2 と 3 は終われば閉じる。
+''' 閉じるのは DialogResult で：Mono は別のモーダル画面がアクティブな間の Close を無視する。
 ''' </summary>
 Public Class mFrmRptPrint
     Inherits System.Windows.Forms.Form
@@ -53,10 +54,10 @@ Public Class mFrmRptPrint
                 sub頁表示()
             Case 2
                 rpt.Document.Print(gstrPrinterNm)
-                Me.Close()
+                Me.DialogResult = DialogResult.OK
             Case 3
                 rpt.Document.SavePdf(gobjCommDB.mstrCSV_Write_File_Name)
-                Me.Close()
+                Me.DialogResult = DialogResult.OK
         End Select
     End Sub
 
@@ -93,7 +94,7 @@ Public Class mFrmRptPrint
         If Viewer.Document Is Nothing Then Exit Sub
         Select Case e
             Case C_F終了
-                Me.Close()
+                Me.DialogResult = DialogResult.Cancel
             Case C_F前頁
                 Viewer.PreviousPage()
                 sub頁表示()

@@ -61,13 +61,16 @@ Public Class mFrm集計明細
         gblnCancel = False
     End Sub
 
-    ''' <summary>表示されるたびに集計して閉じる（Mono は 2 回目以降の ShowDialog で Shown を起こさない）</summary>
+    ''' <summary>
+    ''' 表示されるたびに集計して閉じる（Mono は 2 回目以降の ShowDialog で Shown を起こさない）。
+    ''' 閉じるのは DialogResult で：Mono は別のモーダル画面がアクティブな間の Close を無視する。
+    ''' </summary>
     Private Sub mFrm集計明細_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
         If Not Me.Visible Then Exit Sub
         Me.BeginInvoke(New MethodInvoker(Sub()
                                              Me.Refresh()
                                              sub集計実行()
-                                             Me.Close()
+                                             Me.DialogResult = DialogResult.OK
                                          End Sub))
     End Sub
 
