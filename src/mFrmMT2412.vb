@@ -596,6 +596,8 @@ Public Class mFrmMT2412
             ' The range form is modal and runs the whole session. When it closes, this hidden host
             ' form closes too, ending the application. Mono ignores Close on a disabled form.
             .ShowDialog()
+            ' Disposed now, while its fonts live: under Mono a form it owns, finalized later, lays it out again.
+            .Dispose()
             Me.Enabled = True
             Me.Close()
 
