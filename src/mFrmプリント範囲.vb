@@ -191,6 +191,12 @@ Public Class mFrmプリント範囲
         fnc入力チェック()
     End Sub
 
+    ''' <summary>数字の項目は数字だけを受け付ける</summary>
+    Private Sub txt数字_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txt店舗From.KeyPress, txt店舗To.KeyPress,
+            txt部門From.KeyPress, txt商品From.KeyPress
+        If Not Char.IsControl(e.KeyChar) AndAlso (e.KeyChar < "0"c OrElse e.KeyChar > "9"c) Then e.Handled = True
+    End Sub
+
     ''' <summary>年月（yyyy/MM）を yyyymm に。正しくないときは 0</summary>
     Private Function fnc年月(ByVal strText As String) As Integer
         Dim dtm As Date
@@ -306,6 +312,7 @@ Public Class mFrmプリント範囲
             Case C_F担当
                 sub担当者変更()
             Case Else
+                txt_Leave(txt年月From, EventArgs.Empty)     ' キーは項目を離れないので、ここで確かめる
                 RaiseEvent Frmプリント範囲_Out(e)
         End Select
     End Sub

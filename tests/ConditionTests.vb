@@ -54,6 +54,23 @@ Public Class ConditionTests
     End Sub
 
     <Fact>
+    Public Sub FunctionKeyChecksTheFieldNotYetLeft()
+        NewStart()
+        Dim seen As New List(Of String)
+        RunProgram(Sub()
+                       With gFrmプリント範囲
+                           .txt年月From.Focus()
+                           .txt年月From.Text = "202610"
+                           .txt商品From.Text = ""
+                           Press(.CntFP, 12)
+                           seen.AddRange({.txt日付From.Text, .txt商品From.Text, Shown(.CntFP, "lblMsg"), CStr(Frm問合せ.Visible)})
+                           Press(.CntFP, 1)
+                       End With
+                   End Sub)
+        Assert.Equal({"2026/10/01", "0", "商品:を入力してください。", "False"}, seen)
+    End Sub
+
+    <Fact>
     Public Sub ShiftF1ChangesOperatorOnlyToAKnownOne()
         NewStart()
         Sql("INSERT INTO TANTO VALUES (1, 7, '佐藤')")
