@@ -1284,7 +1284,7 @@ Public Class mFrmMT2412
 
     Public Sub gFrmプリント範囲_Out(ByVal e As Integer)
         Dim intStatus As Integer = 0
-        ' A new report form is created on every call, including keys that never show it.
+        ' A new report form is created on every call and disposed once its key is done.
         Dim objFrmRptPrint As mFrmRptPrint = New mFrmRptPrint
         Dim objFrm設定 As FrmMT2412_設定
         With gFrmプリント範囲
@@ -1311,10 +1311,12 @@ Public Class mFrmMT2412
                     ' 2 for 即印字, 3 for PDF.
                     gintPrintType = 1
                     Call objFrmRptPrint.ShowDialog()
+                    Call objFrmRptPrint.Dispose()
                     objFrmRptPrint = Nothing
                 Case C_F即印刷
                     gintPrintType = 2
                     Call objFrmRptPrint.ShowDialog()
+                    Call objFrmRptPrint.Dispose()
                     objFrmRptPrint = Nothing
                 Case C_FＰＤＦ
                     intStatus = subPDFFile_Out()
@@ -1323,6 +1325,7 @@ Public Class mFrmMT2412
                     If intStatus = 0 Then
                         gintPrintType = 3
                         Call objFrmRptPrint.ShowDialog()
+                        Call objFrmRptPrint.Dispose()
                         objFrmRptPrint = Nothing
                     End If
                 Case C_F実行                                      ' 20 順番確認
@@ -1343,6 +1346,7 @@ Public Class mFrmMT2412
             ' The cancel flag is reset after every key, whatever the key did.
             .mblnChk_Cancel = False
         End With
+        If objFrmRptPrint IsNot Nothing Then objFrmRptPrint.Dispose()
 
     End Sub
 

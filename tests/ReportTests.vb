@@ -77,14 +77,15 @@ Public Class ReportTests
         Assert.Equal(2, PdfSharp.Pdf.IO.PdfReader.Open(printed.FullName, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
     End Sub
 
-    ''' <summary>The preview holds both pages and F8 turns to the second; print number 999 wraps to 1.</summary>
+    ''' <summary>The preview holds both pages and F8 turns to the second; print number 999 wraps to 1; F1 closes and disposes it.</summary>
     <Fact>
     Public Sub F5ShowsThePagesAndTurnsThem()
         ThirtyStores("999")
-        Dim pages As Integer, pageMsg As String = Nothing
+        Dim pages As Integer, pageMsg As String = Nothing, preview As Form = Nothing
         Inquire(Sub()
                     WhenOpen(Function(f) TypeOf f Is mFrmRptPrint AndAlso CType(f, mFrmRptPrint).Viewer.Document IsNot Nothing,
                              Sub(f)
+                                 preview = f
                                  With CType(f, mFrmRptPrint)
                                      pages = .Viewer.Document.Pages.Count
                                      Press(.CntFP, 8)
@@ -97,6 +98,7 @@ Public Class ReportTests
         Assert.Equal(2, pages)
         Assert.Equal("2 / 2 ページ", pageMsg)
         Assert.Equal("1", ReadIni().XmlPrintNo)
+        Assert.True(preview.IsDisposed)
     End Sub
 
     <Fact>
