@@ -1298,6 +1298,7 @@ Public Class mFrmMT2412
                 Case C_F設定
                     objFrm設定 = New FrmMT2412_設定
                     Call objFrm設定.ShowDialog()
+                    Call objFrm設定.Dispose()
                     objFrm設定 = Nothing
                     .CntFP.cntsubFP_Disp(1)
                 Case C_F終了
@@ -1414,6 +1415,7 @@ Public Class mFrmMT2412
             End If
 
         End With
+        Call objFrmSYOHN_Get.Dispose()
     End Sub
 
     Private Sub sub問合せ実行()                        ' 20 順番確認

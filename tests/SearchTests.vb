@@ -11,11 +11,12 @@ Public Class SearchTests
     Public Sub F11ListsDepartmentProductsByNameAndEnterReturnsCode()
         NewStart()
         AddProducts()
-        Dim all As New List(Of String), narrowed As New List(Of String), code As String = Nothing, name As String = Nothing
+        Dim all As New List(Of String), narrowed As New List(Of String), code As String = Nothing, name As String = Nothing, search As Form = Nothing
         RunProgram(Sub()
                        With gFrmプリント範囲
                            WhenOpen(Function(f) TypeOf f Is frmSYOHN_get.mFrmSYOHN_Get,
                                     Sub(f)
+                                        search = f
                                         Dim frm As frmSYOHN_get.mFrmSYOHN_Get = CType(f, frmSYOHN_get.mFrmSYOHN_Get)
                                         all.AddRange(frm.lvw商品.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))))
                                         frm.txt商品名.Text = "ジュース"
@@ -33,6 +34,7 @@ Public Class SearchTests
         Assert.Equal({"4901000000017"}, narrowed)
         Assert.Equal("4901000000017", code)
         Assert.Equal("りんごジュース", name)
+        Assert.True(search.IsDisposed)
     End Sub
 
     <Fact>

@@ -16,10 +16,11 @@ Public Class SettingsTests
     <Fact>
     Public Sub OkStoresPrinterInLayoutAndHeader()
         NewStart()
-        Dim header As String = Nothing
+        Dim header As String = Nothing, settings As Form = Nothing
         RunProgram(Sub()
                        WhenOpen(Function(f) TypeOf f Is FrmMT2412_設定,
                                 Sub(f)
+                                    settings = f
                                     CType(f, FrmMT2412_設定).lstプリンター.SelectedItem = "MT2412"
                                     CType(f, Form).AcceptButton.PerformClick()
                                 End Sub)
@@ -30,6 +31,7 @@ Public Class SettingsTests
         Assert.Contains("<Xmlプリンター>MT2412</Xmlプリンター>", LayoutText())
         Assert.Equal("MT2412", header)
         Assert.Equal("MT2412", PrinterShown())
+        Assert.True(settings.IsDisposed)
     End Sub
 
     <Fact>
