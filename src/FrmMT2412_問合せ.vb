@@ -99,11 +99,11 @@ Public Class FrmMT2412_問合せ
     Public Event Frmプリント範囲_Out As Frmプリント範囲_OutEventHandler
 
 #Region "フォームロード"
-    Private Sub FrmMT2412_カレンダー_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FrmMT2412_問合せ_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
     End Sub
 
-    Private Sub FrmMT2412_カレンダー_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmMT2412_問合せ_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         'コントロール初期処理
         CntHP.mcntHP_Init()
         ' Both panels are initialised before any of their arrays are filled, and their Disp calls
@@ -188,7 +188,7 @@ Public Class FrmMT2412_問合せ
 #Region "キーボードイベントプロシージャー"
 
     '画面起動後、キー押下のイベントプロシージャー
-    Private Sub FrmMT2412_カレンダー_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FrmMT2412_問合せ_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         ' Only F1 to F12 are forwarded. Because the form sets KeyPreview, these keys arrive here
         ' even while the grid has focus.

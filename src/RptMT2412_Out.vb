@@ -324,7 +324,7 @@ Public Class RptMT2412_Out
     End Sub
 
 #Region "データセット取得"
-    Private Sub RptMT2412_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptMT2412_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
         Dim mintColCnt As Integer = gdtbMain.Columns.Count   '列数
         Dim mintY As Integer = 0
 
