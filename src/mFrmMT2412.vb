@@ -898,11 +898,9 @@ Public Class mFrmMT2412
         gudtチェックボックス項目Data(intIndex).mblnchkNm2Flag = CBool(strData(11))  '11	チェックボックス2表示フラグ
         gudtチェックボックス項目Data(intIndex).mintchkNm2_X = CInt(strData(12))     '12	チェックボックス2	X座標
         gudtチェックボックス項目Data(intIndex).mintchkNm2_Y = CInt(strData(13))      '13	チェックボックス2	Y座標
-        ' C_レポート and C_レジ only supply the numbers 14 and 15 as field positions in the checkbox
-        ' definition.
-        gudtチェックボックス項目Data(intIndex).mstrchkNm2 = strData(C_レポート)          '14	チェックボックス名2設定
+        gudtチェックボックス項目Data(intIndex).mstrchkNm2 = strData(14)          '14	チェックボックス名2設定
 
-        gudtチェックボックス項目Data(intIndex).mblnchkNm3Flag = CBool(strData(C_レジ))  '15	チェックボックス3表示フラグ
+        gudtチェックボックス項目Data(intIndex).mblnchkNm3Flag = CBool(strData(15))  '15	チェックボックス3表示フラグ
         gudtチェックボックス項目Data(intIndex).mintchkNm3_X = CInt(strData(16))     '16	チェックボックス3	X座標
         gudtチェックボックス項目Data(intIndex).mintchkNm3_Y = CInt(strData(17))      '17	チェックボックス3	Y座標
         gudtチェックボックス項目Data(intIndex).mstrchkNm3 = strData(18)          '18	チェックボックス名3設定
@@ -990,13 +988,10 @@ Public Class mFrmMT2412
         gudt項目Data(intIndex).mstrNoteContents = strData(11)                    '11	"注意書き"内容
         gudt項目Data(intIndex).mintToTxtFlag = CInt(strData(12))   '12	From-To使用フラグ
         gudt項目Data(intIndex).mlngInitFrom = CLng(strData(13))   '13	初期値From
-        ' C_レポート and C_レジ stand in for field positions 14 and 15, and C_F設定 at field 17 below does
-        ' the same. Editing those constants would shift which CSV field fills InitTo, NnsMaxByte
-        ' and Memo1.
-        gudt項目Data(intIndex).mlngInitTo = CLng(strData(C_レポート))     '14	初期値To
-        gudt項目Data(intIndex).mintNnsMaxByte = CInt(strData(C_レジ))   '15	バイト数
+        gudt項目Data(intIndex).mlngInitTo = CLng(strData(14))     '14	初期値To
+        gudt項目Data(intIndex).mintNnsMaxByte = CInt(strData(15))   '15	バイト数
         gudt項目Data(intIndex).mintCopyFlag = CInt(strData(16))   '16	前項目複写フラグ
-        gudt項目Data(intIndex).mstrMemo1 = strData(C_F設定)                      '17	備考１
+        gudt項目Data(intIndex).mstrMemo1 = strData(17)                      '17	備考１
         gudt項目Data(intIndex).mstrMemo2 = strData(18)                           '18	備考２
     End Sub
 
@@ -1372,8 +1367,7 @@ Public Class mFrmMT2412
             ' While the range form reports an input error, execution is refused with message 17.
             If .mblnERR_On = True Then
                 With gobjCommDB
-                    ' C_F設定 supplies message number 17 here, not a function key.
-                    If .FncGET_MSG(C_F設定, C_F設定) = True Then
+                    If .FncGET_MSG(17, 17) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -1650,9 +1644,9 @@ Public Class mFrmMT2412
             .gPara基本(1).lngTo = CLng(Replace(gFrmプリント範囲.txt日付To.Text, "/", ""))
 
             ' 商品
-            .gPara基本(C_得意先).blnWhereFlag = True
-            .gPara基本(C_得意先).lngFrom = CLng(gFrmプリント範囲.txt商品From.Text)
-            .gPara基本(C_得意先).lngTo = CLng(gFrmプリント範囲.txt商品From.Text)
+            .gPara基本(10).blnWhereFlag = True
+            .gPara基本(10).lngFrom = CLng(gFrmプリント範囲.txt商品From.Text)
+            .gPara基本(10).lngTo = CLng(gFrmプリント範囲.txt商品From.Text)
 
         End With
     End Sub
@@ -1768,11 +1762,8 @@ Public Class mFrmMT2412
             '---------------------------------------------------------------------------
             With gFrm集計明細
                 .gPara基本(3).intGroup = 0 '??
-                ' C_RBN2_1 and C_RBN2_2 (41 and 42), C_得意先 (10), C_レポート (14), C_レジ (15) and C_F設定
-                ' (17) serve only as numeric slots in gPara取得. Changing any of those constants
-                ' moves which slot is switched on.
-                .gPara取得(C_RBN2_1).blnGetFlag = True
-                .gPara取得(C_RBN2_2).blnGetFlag = True
+                .gPara取得(41).blnGetFlag = True
+                .gPara取得(42).blnGetFlag = True
                 .gPara取得(1).blnGetFlag = True
                 .gPara取得(1).intTotal41 = 1
                 .gPara取得(1).intTotal42 = 1
@@ -1782,20 +1773,20 @@ Public Class mFrmMT2412
                 '----------------------------------------------------------------
 
 
-                .gPara取得(C_得意先).blnGetFlag = True
-                .gPara取得(C_得意先).intTotal41 = 1
-                .gPara取得(C_得意先).intTotal42 = 1
+                .gPara取得(10).blnGetFlag = True
+                .gPara取得(10).intTotal41 = 1
+                .gPara取得(10).intTotal42 = 1
                 .gPara取得(11).blnGetFlag = True
                 ' This entry uses -1 for both totals while its neighbours use 1. Keep the sign
                 ' when copying this block.
                 .gPara取得(11).intTotal41 = -1
                 .gPara取得(11).intTotal42 = -1
-                .gPara取得(C_レポート).blnGetFlag = True
-                .gPara取得(C_レポート).intTotal42 = 1
-                .gPara取得(C_レジ).blnGetFlag = True
-                .gPara取得(C_レジ).intTotal42 = 1      ' ##20007/30　条件-1恐らく意味なし
-                .gPara取得(C_F設定).blnGetFlag = True
-                .gPara取得(C_F設定).intTotal42 = 1      ' ##20007/30　条件-1恐らく意味なし
+                .gPara取得(14).blnGetFlag = True
+                .gPara取得(14).intTotal42 = 1
+                .gPara取得(15).blnGetFlag = True
+                .gPara取得(15).intTotal42 = 1      ' ##20007/30　条件-1恐らく意味なし
+                .gPara取得(17).blnGetFlag = True
+                .gPara取得(17).intTotal42 = 1      ' ##20007/30　条件-1恐らく意味なし
                 .gPara取得(18).blnGetFlag = True
                 .gPara取得(18).intTotal42 = 1      ' ##20007/30　条件-1恐らく意味なし
                 .gPara取得(19).blnGetFlag = True
