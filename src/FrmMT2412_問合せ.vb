@@ -119,48 +119,48 @@ Public Class FrmMT2412_問合せ
         'Fkyeの表示制御をTrue（表示）に設定
         CntFP.mcntFPintF_FUNC(0) = True
         'F1を表示設定にする
-        CntFP.mcntFPintF_FUNC(1) = True
+        CntFP.mcntFPintF_FUNC(C_F終了) = True
         'プロパティ設定 シンボル
-        CntFP.mcntFPstrL_NAME(1) = "F1"
+        CntFP.mcntFPstrL_NAME(C_F終了) = "F1"
         'プロパティ設定 名称
-        CntFP.mcntFPstrB_NAME(1) = "戻る"
+        CntFP.mcntFPstrB_NAME(C_F終了) = "戻る"
         'ボタン色初期設定 BackColor
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
+        CntFP.mcntFPcolBColor(C_F終了) = Color.LightCoral
         'ボタン色初期設定 ForeColor
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPcolFColor(C_F終了) = Color.Black
 
         'F5を表示設定にする
-        CntFP.mcntFPintF_FUNC(5) = True
+        CntFP.mcntFPintF_FUNC(C_F印刷) = True
         'プロパティ設定 シンボル
-        CntFP.mcntFPstrL_NAME(5) = "F5"
+        CntFP.mcntFPstrL_NAME(C_F印刷) = "F5"
         'プロパティ設定 名称
-        CntFP.mcntFPstrB_NAME(5) = "表示"
+        CntFP.mcntFPstrB_NAME(C_F印刷) = "表示"
         'ボタン色初期設定 BackColor
-        CntFP.mcntFPcolBColor(5) = gcolB表示
+        CntFP.mcntFPcolBColor(C_F印刷) = gcolB表示
         'ボタン色初期設定 ForeColor
-        CntFP.mcntFPcolFColor(5) = gcolF表示
+        CntFP.mcntFPcolFColor(C_F印刷) = gcolF表示
 
         'F6を表示設定にする
-        CntFP.mcntFPintF_FUNC(6) = True
+        CntFP.mcntFPintF_FUNC(C_F即印刷) = True
         'プロパティ設定 シンボル
-        CntFP.mcntFPstrL_NAME(6) = "F6"
+        CntFP.mcntFPstrL_NAME(C_F即印刷) = "F6"
         'プロパティ設定 名称
-        CntFP.mcntFPstrB_NAME(6) = "即印字"
+        CntFP.mcntFPstrB_NAME(C_F即印刷) = "即印字"
         'ボタン色初期設定 BackColor
-        CntFP.mcntFPcolBColor(6) = gcolB即印字
+        CntFP.mcntFPcolBColor(C_F即印刷) = gcolB即印字
         'ボタン色初期設定 ForeColor
-        CntFP.mcntFPcolFColor(6) = gcolF即印字
+        CntFP.mcntFPcolFColor(C_F即印刷) = gcolF即印字
 
         'F7を表示設定にする
-        CntFP.mcntFPintF_FUNC(7) = True
+        CntFP.mcntFPintF_FUNC(C_FＰＤＦ) = True
         'プロパティ設定 シンボル
-        CntFP.mcntFPstrL_NAME(7) = "F7"
+        CntFP.mcntFPstrL_NAME(C_FＰＤＦ) = "F7"
         'プロパティ設定 名称
-        CntFP.mcntFPstrB_NAME(7) = "ＰＤＦ"
+        CntFP.mcntFPstrB_NAME(C_FＰＤＦ) = "ＰＤＦ"
         'ボタン色初期設定 BackColor
-        CntFP.mcntFPcolBColor(7) = gcolBＰＤＦ
+        CntFP.mcntFPcolBColor(C_FＰＤＦ) = gcolBＰＤＦ
         'ボタン色初期設定 ForeColor
-        CntFP.mcntFPcolFColor(7) = gcolFＰＤＦ
+        CntFP.mcntFPcolFColor(C_FＰＤＦ) = gcolFＰＤＦ
 
         '有効・無効化
         Dim intI As Integer

@@ -429,7 +429,7 @@ Public Class mFrmMT2412
         ' Outside multi-store mode the store From-To pair is turned off and focus starts on the
         ' year-month field.
         If gintIni処理店舗 <> 99999 Then
-            gFrmプリント範囲.gudt項目Data(1).mintToTxtFlag = 0
+            gFrmプリント範囲.gudt項目Data(C_店舗).mintToTxtFlag = 0
             gFrmプリント範囲.txt年月From.SelectAll()
         End If
 
@@ -506,17 +506,17 @@ Public Class mFrmMT2412
             '----------------------------------------------------------------------------------
             .CntFP.mcntFP_Init()                    '!!!!!   変数初期化
             .CntFP.mcntFPintF_FUNC(0) = True
-            .CntFP.mcntFPintF_FUNC(1) = True         '!!!!! 終了
-            .CntFP.mcntFPstrL_NAME(1) = "F1"          '!!!!! Lable部
-            .CntFP.mcntFPstrB_NAME(1) = "終了"        '!!!!! Button部
-            .CntFP.mcntFPcolBColor(1) = Color.LightCoral '!!!!! ボタンの色①
-            .CntFP.mcntFPcolFColor(1) = Color.Black   '!!!!! ボタンの色②
+            .CntFP.mcntFPintF_FUNC(C_F終了) = True         '!!!!! 終了
+            .CntFP.mcntFPstrL_NAME(C_F終了) = "F1"          '!!!!! Lable部
+            .CntFP.mcntFPstrB_NAME(C_F終了) = "終了"        '!!!!! Button部
+            .CntFP.mcntFPcolBColor(C_F終了) = Color.LightCoral '!!!!! ボタンの色①
+            .CntFP.mcntFPcolFColor(C_F終了) = Color.Black   '!!!!! ボタンの色②
 
-            .CntFP.mcntFPintF_FUNC(3) = False         		 '!!!!! 中止
-            .CntFP.mcntFPstrL_NAME(3) = "F3"        	 '!!!!! Lable部
-            .CntFP.mcntFPstrB_NAME(3) = "中止"        '!!!!! Button部
-            .CntFP.mcntFPcolBColor(3) = Color.LightPink '!!!!! ボタンの色①
-            .CntFP.mcntFPcolFColor(3) = Color.Red   '!!!!! ボタンの色②
+            .CntFP.mcntFPintF_FUNC(C_F中止) = False         		 '!!!!! 中止
+            .CntFP.mcntFPstrL_NAME(C_F中止) = "F3"        	 '!!!!! Lable部
+            .CntFP.mcntFPstrB_NAME(C_F中止) = "中止"        '!!!!! Button部
+            .CntFP.mcntFPcolBColor(C_F中止) = Color.LightPink '!!!!! ボタンの色①
+            .CntFP.mcntFPcolFColor(C_F中止) = Color.Red   '!!!!! ボタンの色②
 
             .CntFP.mcntFPintF_FUNC(C_F印刷) = True         '!!!!! 印刷
             .CntFP.mcntFPstrL_NAME(C_F印刷) = "F5"        '!!!!! Lable部
@@ -542,11 +542,11 @@ Public Class mFrmMT2412
             .CntFP.mcntFPcolBColor(C_FＣＳＶ) = gcolBＣＳＶ     '!!!!! ボタンの色①
             .CntFP.mcntFPcolFColor(C_FＣＳＶ) = gcolFＣＳＶ     '!!!!! ボタンの色②
 
-            .CntFP.mcntFPintF_FUNC(11) = False          '!!!!! 検索
-            .CntFP.mcntFPstrL_NAME(11) = "F11"        	 '!!!!! Lable部
-            .CntFP.mcntFPstrB_NAME(11) = "商品検索"        '!!!!! Button部
-            .CntFP.mcntFPcolBColor(11) = gcolBＣＳＶ     '!!!!! ボタンの色①
-            .CntFP.mcntFPcolFColor(11) = gcolFＣＳＶ     '!!!!! ボタンの色②
+            .CntFP.mcntFPintF_FUNC(C_F検索) = False          '!!!!! 検索
+            .CntFP.mcntFPstrL_NAME(C_F検索) = "F11"        	 '!!!!! Lable部
+            .CntFP.mcntFPstrB_NAME(C_F検索) = "商品検索"        '!!!!! Button部
+            .CntFP.mcntFPcolBColor(C_F検索) = gcolBＣＳＶ     '!!!!! ボタンの色①
+            .CntFP.mcntFPcolFColor(C_F検索) = gcolFＣＳＶ     '!!!!! ボタンの色②
 
             .CntFP.mcntFPintF_FUNC(C_F実行) = True         '!!!!! 実行
             .CntFP.mcntFPstrL_NAME(C_F実行) = "F12"        '!!!!! Lable部
@@ -583,14 +583,14 @@ Public Class mFrmMT2412
             '----------------------------------------------------------------------------------
             .CntHP.mcntHP_NAME(8) = Format(glngIni担当者, "00000")                '!!!!!	直接入力内容
             .CntHP.mcntHP_Disp()               '!!!!!	ヘッダー表示処理
-            .Fkey(1) = True
-            .Fkey(3) = True
-            .Fkey(5) = False
-            .Fkey(6) = False
-            .Fkey(7) = False
-            .Fkey(8) = False
-            .Fkey(11) = True
-            .Fkey(13) = True
+            .Fkey(C_F終了) = True
+            .Fkey(C_F中止) = True
+            .Fkey(C_F印刷) = False
+            .Fkey(C_F即印刷) = False
+            .Fkey(C_FＰＤＦ) = False
+            .Fkey(C_FＣＳＶ) = False
+            .Fkey(C_F検索) = True
+            .Fkey(C_F担当) = True
             .Fkey(C_F設定) = True
             .subFkey_Function()
             ' The range form is modal and runs the whole session. When it closes, this hidden host
@@ -748,60 +748,60 @@ Public Class mFrmMT2412
         strData = Split(mXml画面定義.Xmlタイトル, ",")
         Call sub各項目定義変換処理(strData, 0)
         strData = Split(mXml画面定義.Xml店舗, ",")
-        Call sub各項目定義変換処理(strData, 1)
+        Call sub各項目定義変換処理(strData, C_店舗)
         strData = Split(mXml画面定義.Xml年月, ",")
-        Call sub各項目定義変換処理(strData, 2)
+        Call sub各項目定義変換処理(strData, C_年月)
         strData = Split(mXml画面定義.Xml日付, ",")
-        Call sub各項目定義変換処理(strData, 3)
+        Call sub各項目定義変換処理(strData, C_日付)
         strData = Split(mXml画面定義.Xml大分類, ",")
-        Call sub各項目定義変換処理(strData, 4)
+        Call sub各項目定義変換処理(strData, C_大分)
         strData = Split(mXml画面定義.Xml分類, ",")
-        Call sub各項目定義変換処理(strData, 5)
+        Call sub各項目定義変換処理(strData, C_分類)
         strData = Split(mXml画面定義.Xml部門, ",")
-        Call sub各項目定義変換処理(strData, 6)
+        Call sub各項目定義変換処理(strData, C_部門)
         strData = Split(mXml画面定義.Xml仕入先, ",")
-        Call sub各項目定義変換処理(strData, 7)
+        Call sub各項目定義変換処理(strData, C_仕入先)
         strData = Split(mXml画面定義.Xmlメーカー, ",")
-        Call sub各項目定義変換処理(strData, 8)
+        Call sub各項目定義変換処理(strData, C_メーカー)
         strData = Split(mXml画面定義.Xml商品, ",")
-        Call sub各項目定義変換処理(strData, 9)
+        Call sub各項目定義変換処理(strData, C_商品)
         strData = Split(mXml画面定義.Xml得意先, ",")
         Call sub各項目定義変換処理(strData, C_得意先)
         strData = Split(mXml画面定義.Xml担当者, ",")
-        Call sub各項目定義変換処理(strData, 11)
+        Call sub各項目定義変換処理(strData, C_担当者)
         strData = Split(mXml画面定義.Xmlクラス, ",")
-        Call sub各項目定義変換処理(strData, 12)
+        Call sub各項目定義変換処理(strData, C_クラス)
         strData = Split(mXml画面定義.Xml委託, ",")
-        Call sub各項目定義変換処理(strData, 13)
+        Call sub各項目定義変換処理(strData, C_委託)
         strData = Split(mXml画面定義.Xmlレポート, ",")
         Call sub各項目定義変換処理(strData, C_レポート)
         strData = Split(mXml画面定義.Xmlレジ, ",")
         Call sub各項目定義変換処理(strData, C_レジ)
 
         strData = Split(mXml画面定義.Xmlチェック1, ",")
-        subチェックボックス定義変換処理(strData, 1)
+        subチェックボックス定義変換処理(strData, C_チェック1)
 
         strData = Split(mXml画面定義.Xmlチェック2, ",")
-        subチェックボックス定義変換処理(strData, 2)
+        subチェックボックス定義変換処理(strData, C_チェック2)
 
         strData = Split(mXml画面定義.Xmlラジオ1, ",")
-        subラジオボックス定義変換処理(strData, 1)
+        subラジオボックス定義変換処理(strData, C_ラジオ1)
 
         strData = Split(mXml画面定義.Xmlラジオ2, ",")
-        subラジオボックス定義変換処理(strData, 2)
+        subラジオボックス定義変換処理(strData, C_ラジオ2)
 
         strData = Split(mXml画面定義.Xmlラジオ3, ",")
-        subラジオボックス定義変換処理(strData, 3)
+        subラジオボックス定義変換処理(strData, C_ラジオ3)
 
         'ヘッダー
         strData = Split(mXml画面定義.Xml帳票ヘッダーA, ",")
-        Call sub帳票ヘッダー項目定義変換処理(strData, 1)
+        Call sub帳票ヘッダー項目定義変換処理(strData, C_ヘッダー1)
         strData = Split(mXml画面定義.Xml帳票ヘッダーB, ",")
-        Call sub帳票ヘッダー項目定義変換処理(strData, 2)
+        Call sub帳票ヘッダー項目定義変換処理(strData, C_ヘッダー2)
         strData = Split(mXml画面定義.Xml帳票ヘッダーC, ",")
-        Call sub帳票ヘッダー項目定義変換処理(strData, 3)
+        Call sub帳票ヘッダー項目定義変換処理(strData, C_ヘッダー3)
         strData = Split(mXml画面定義.Xml帳票ヘッダーD, ",")
-        Call sub帳票ヘッダー項目定義変換処理(strData, 4)
+        Call sub帳票ヘッダー項目定義変換処理(strData, C_ヘッダー4)
 
 
         gstrPrinterNm = mXml画面定義.Xmlプリンター
@@ -1614,7 +1614,7 @@ Public Class mFrmMT2412
             '抽出条件　設定
             '----------------------------------------------------------------------------
             '店舗　　　
-            If gudt項目Data(1).mintFlag = 1 Then
+            If gudt項目Data(C_店舗).mintFlag = 1 Then
                 If gintIni処理店舗 = 99999 Then
                     ' Store 0 to 99999 or higher means every store, so no store condition is set.
                     ' For example, 0–99999 gives no WHERE on stores, while 0–500 restricts the
