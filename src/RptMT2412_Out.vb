@@ -325,9 +325,6 @@ Public Class RptMT2412_Out
 
 #Region "データセット取得"
     Private Sub RptMT2412_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
-        Dim mintColCnt As Integer = gdtbMain.Columns.Count   '列数
-        Dim mintY As Integer = 0
-
         ' Ends the data when the cursor passes the last row. With an empty table this is hit on
         ' the first fetch, no detail rows print, and the report footer still shows.
         If mintI > mintDitailMax - 1 Then

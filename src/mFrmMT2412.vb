@@ -838,9 +838,7 @@ Public Class mFrmMT2412
     ''' Header lines need at least 31 fields, because names are taken from positions 1 through 30.
     ''' Trailing empty fields give empty header names.
     ''' </summary>
-    Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-        Dim intIndex As Integer
-        intIndex = intI
+    Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal intIndex As Integer)
 
         gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm1 = strData(1)
         gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm2 = strData(2)
@@ -879,9 +877,7 @@ Public Class mFrmMT2412
     ''' position and size, then six groups of show-flag, X, Y and caption. That makes at least 31
     ''' fields. CBool accepts the "1"/"0" show flags.
     ''' </summary>
-    Private Sub subチェックボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-        Dim intIndex As Integer
-        intIndex = intI
+    Private Sub subチェックボックス定義変換処理(ByVal strData() As String, ByVal intIndex As Integer)
 
         gudtチェックボックス項目Data(intIndex).mintFlag = CInt(strData(1))       '1	Flag設定
         gudtチェックボックス項目Data(intIndex).mstrGbxNm = strData(2)            '2	ｸﾞﾙｰﾌﾟﾎﾞｯｸｽ名設定
@@ -921,9 +917,7 @@ Public Class mFrmMT2412
         gudtチェックボックス項目Data(intIndex).mstrchkNm6 = strData(30)          '30	チェックボックス名6設定
 
     End Sub
-    Private Sub subラジオボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-        Dim intIndex As Integer
-        intIndex = intI
+    Private Sub subラジオボックス定義変換処理(ByVal strData() As String, ByVal intIndex As Integer)
 
 
         gudtラジオボックス項目Data(intIndex).mintFlag = CInt(strData(1))       '1	Flag設定
@@ -968,9 +962,7 @@ Public Class mFrmMT2412
     ''' raises IndexOutOfRangeException. During startup that is caught in subXml_画面定義_Read, which
     ''' reports message 90 and closes.
     ''' </summary>
-    Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-        Dim intIndex As Integer
-        intIndex = intI
+    Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intIndex As Integer)
 
         ' Worked example from the default store line: flag 1, key 1, position 220,124, From-To
         ' flag 1, InitFrom 0, InitTo 99999, NnsMaxByte 5. This gives a store range of 0–99999
@@ -1016,7 +1008,6 @@ Public Class mFrmMT2412
     ''' 商品在庫問合せ表_ followed by the id and .csv.
     ''' </summary>
     Private Sub subＣＳＶ書出処理()
-        Dim strFilePath As String
         Dim intErr_Status As Integer
 
 
@@ -1039,7 +1030,6 @@ Public Class mFrmMT2412
         gobjCommDB.mstrCSV_Write_Filter = "CSVファイル(*.csv)|*.CSV"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".CSV"
         Call gobjCommDB.pfcCSV_Write_Main()
-        strFilePath = gobjCommDB.mstrCSV_Write_File_Name
         intErr_Status = gobjCommDB.mintCSV_Write_Status
         ' Status 0 means the file was opened, 1 no name given, 2 cancelled; anything else is an
         ' open error. Each shows its own guide message.
@@ -1651,7 +1641,6 @@ Public Class mFrmMT2412
         End With
     End Sub
     Private Function subPDFFile_Out() As Integer
-        Dim strFilePath As String
         Dim intErr_Status As Integer
 
         ' The CSV dialog settings are reused for PDF. Only the title, folder, name and filter
@@ -1662,7 +1651,6 @@ Public Class mFrmMT2412
         gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
         Call gobjCommDB.pfcCSV_Write_Main()
-        strFilePath = gobjCommDB.mstrCSV_Write_File_Name
         intErr_Status = gobjCommDB.mintCSV_Write_Status
         Select Case intErr_Status
 
