@@ -1218,7 +1218,7 @@ Public Class mFrmMT2412
         'Mainへプラス・書き込み処理
         '**************************************************************************
         cols(0) = gItemData.intTenpo
-        ' Find works on the single-column primary key TENPOCD set in subMain_DataTable_Set, so
+        ' Find works on the single-column primary key TENPOCD set in subMainDataTable_Set, so
         ' cols must hold exactly one value. A store already in gdtbMain has this row's figures
         ' added to it. Any other store gets a new row.
         ShurowTenpo = gdtbMain.Rows.Find(cols)

@@ -1,4 +1,4 @@
-''' <summary>F11 商品検索 (search issue).</summary>
+''' <summary>F11 商品検索.</summary>
 Public Class SearchTests
     Private Sub AddProducts()
         Sql("INSERT INTO BUMON VALUES (1, 10, '食品'), (1, 20, '衣料')")

@@ -1,4 +1,4 @@
-''' <summary>Shift+F5 設定 (settings issue).</summary>
+''' <summary>Shift+F5 設定.</summary>
 Public Class SettingsTests
     Private Function LayoutText() As String
         Return File.ReadAllText(LayoutFile, Text.Encoding.GetEncoding("Shift_JIS"))

@@ -1,4 +1,4 @@
-''' <summary>Start, layout file and end of the program (build issue).</summary>
+''' <summary>Start, layout file and end of the program.</summary>
 Public Class StartTests
     <Fact>
     Public Sub FirstStartCreatesLayoutAndShowsConditionScreen()
